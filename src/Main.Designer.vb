@@ -30,9 +30,12 @@ Partial Class Main
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader4 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.Ppnew1 = New CamCamURLHistory.PPNEW()
+        Me.SplitterCustom1 = New CamCamURLHistory.SplitterCustom()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
+        Me.Ppnew1.SuspendLayout()
         Me.SuspendLayout()
         '
         'ListView1
@@ -44,7 +47,8 @@ Partial Class Main
         Me.ListView1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.ListView1.Location = New System.Drawing.Point(0, 0)
         Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(584, 290)
+        Me.ListView1.OwnerDraw = True
+        Me.ListView1.Size = New System.Drawing.Size(584, 258)
         Me.ListView1.SmallImageList = Me.ImageList1
         Me.ListView1.TabIndex = 2
         Me.ListView1.UseCompatibleStateImageBehavior = False
@@ -75,6 +79,27 @@ Partial Class Main
         Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.ImageList1.ImageSize = New System.Drawing.Size(16, 16)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'Ppnew1
+        '
+        Me.Ppnew1.Controls.Add(Me.Label3)
+        Me.Ppnew1.Controls.Add(Me.Label2)
+        Me.Ppnew1.Controls.Add(Me.Label1)
+        Me.Ppnew1.Controls.Add(Me.SplitterCustom1)
+        Me.Ppnew1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Ppnew1.Location = New System.Drawing.Point(0, 258)
+        Me.Ppnew1.Name = "Ppnew1"
+        Me.Ppnew1.Size = New System.Drawing.Size(584, 32)
+        Me.Ppnew1.TabIndex = 3
+        '
+        'SplitterCustom1
+        '
+        Me.SplitterCustom1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SplitterCustom1.Location = New System.Drawing.Point(0, 0)
+        Me.SplitterCustom1.Name = "SplitterCustom1"
+        Me.SplitterCustom1.PolaritySettings = CamCamURLHistory.SplitterCustom.POLS.Vertical
+        Me.SplitterCustom1.Size = New System.Drawing.Size(584, 1)
+        Me.SplitterCustom1.TabIndex = 45
         '
         'Label3
         '
@@ -122,10 +147,12 @@ Partial Class Main
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(584, 290)
         Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Ppnew1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Main"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "History"
+        Me.Ppnew1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub

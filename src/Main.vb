@@ -17,6 +17,7 @@ Public Class Main
         ' A missing "history" value gives Nothing, which makes the regex call throw into the empty
         ' Catch.
         RAW = regKey.GetValue("history")
+        regKey.Close()
         Try
             filtering(RAW, "<", ">")
         Catch ex As Exception
