@@ -58,6 +58,7 @@ Public Class PPNEW
         ' Edge lines are drawn only when CustomLine is False, so the default True leaves the panel
         ' plain.
         If CustomLine = True Then Exit Sub
+        Dim edgePen As New Pen(Color.FromArgb(25, 10, 25, 10))
 
         Select Case Me._POsition
 
@@ -67,18 +68,19 @@ Public Class PPNEW
                 ' The rectangle starts on the last row and is two pixels tall, so only its top
                 ' edge stays inside the panel. It spans x 1 to Width-2, e.g. 1 to 98 for Width
                 ' 100.
-                e.Graphics.DrawRectangle(New Pen(Color.FromArgb(25, 10, 25, 10)), 1, Me.Height - 1, Me.Width - 3, 2)
+                e.Graphics.DrawRectangle(edgePen, 1, Me.Height - 1, Me.Width - 3, 2)
 
             Case PPNEW.DrawPosition.Top
                 ' Starting one pixel above the panel leaves only the lower edge at y=1 and short
                 ' side stubs visible.
-                e.Graphics.DrawRectangle(New Pen(Color.FromArgb(25, 10, 25, 10)), 1, -1, Me.Width - 3, 2)
+                e.Graphics.DrawRectangle(edgePen, 1, -1, Me.Width - 3, 2)
 
             Case PPNEW.DrawPosition.Both
-                e.Graphics.DrawRectangle(New Pen(Color.FromArgb(25, 10, 25, 10)), 1, -1, Me.Width - 3, 2)
-                e.Graphics.DrawRectangle(New Pen(Color.FromArgb(25, 10, 25, 10)), 1, Me.Height - 1, Me.Width - 3, 2)
+                e.Graphics.DrawRectangle(edgePen, 1, -1, Me.Width - 3, 2)
+                e.Graphics.DrawRectangle(edgePen, 1, Me.Height - 1, Me.Width - 3, 2)
 
         End Select
+        edgePen.Dispose()
     End Sub
     'End Draw
 
@@ -196,6 +198,7 @@ Public Class ZakuTextbox
             e.Graphics.DrawString(Me._CustomText, Me.Font, ts, 2, 5)
 
         End If
+        ts.Dispose()
     End Sub
     Private Sub textBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles textBox1.KeyPress
 

@@ -7,6 +7,7 @@ Public Class Main
 #Region "Initilization"
 
     Private regKey As RegistryKey
+    Private rowFont As New Font("Arial", 8.25!, FontStyle.Bold)
 
 #End Region
 
@@ -73,7 +74,7 @@ Public Class Main
         new_item.ImageIndex = 1
         new_item.ForeColor = Color.Gray
         new_item.UseItemStyleForSubItems = True
-        new_item.Font = New Font("Arial", 8.25!, FontStyle.Bold)
+        new_item.Font = rowFont
         ' An entry is marked as today when any subitem text contains today's date in the current
         ' culture's format.
         Dim tkd As String = My.Computer.Clock.LocalTime.Date
@@ -120,13 +121,13 @@ Public Class Main
         'Called On Mouse DoubleClick
     End Sub
 
-    Private Sub ListView1_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ListView1.SelectedIndexChanged
+    Private Sub ListView1_ItemSelectionChanged(sender As Object, e As ListViewItemSelectionChangedEventArgs) Handles ListView1.ItemSelectionChanged
         'Called On Item Selected
-        For Each lvItem As ListViewItem In ListView1.SelectedItems
+        If e.IsSelected Then
             ' Subitem 3 is the URL column.
-            System.Diagnostics.Process.Start(lvItem.SubItems.Item(3).Text)
+            System.Diagnostics.Process.Start(e.Item.SubItems.Item(3).Text)
 
-        Next
+        End If
 
     End Sub
 

@@ -69,6 +69,28 @@ Public Class HistoryTests
                     End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SelectingARowOpensThatRowsUrlOnce()
+        ' Mono here opens a local program but no web address (NOTES.md), so scripts stand for the URLs.
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        For Each name As String In {"a", "b"}
+            IO.File.WriteAllText(IO.Path.Combine(folder, name), "#!/bin/sh" & vbLf & "echo " & name & " >> '" & folder & "/opened'" & vbLf)
+            Process.Start("chmod", "+x '" & IO.Path.Combine(folder, name) & "'").WaitForExit()
+        Next
+        WithHistory("<a|1|01/02/2020|" & folder & "/a><b|1|01/02/2020|" & folder & "/b>",
+                    Sub()
+                        Using form As New Main()
+                            form.Show()
+                            form.ListView1.Items(0).Selected = True
+                            form.ListView1.Items(1).Selected = True
+                        End Using
+                    End Sub)
+        Threading.Thread.Sleep(1500)
+        Assert.Equal({"a", "b"}, IO.File.ReadAllLines(IO.Path.Combine(folder, "opened")).OrderBy(Function(line) line))
+        IO.Directory.Delete(folder, True)
+    End Sub
+
     Private Shared Function Texts(row As ListViewItem) As String()
         Return row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()
     End Function
