@@ -364,7 +364,7 @@ Public Class SplitterCustom
         MyBase.New()
         MyBase.DoubleBuffered = True
     End Sub
-    Private Sub Label5_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+    Private Sub SplitterCustom_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         Select Case POLARITY
 
 
