@@ -47,23 +47,23 @@ Public Class Main
                 Dim value As String = match.Groups(1).Value
                 ' Use the matched string...
 
-                Dim b As String()
-                Dim xxx As String
+                Dim subitems As String()
+                Dim sizeText As String
                 ' Expects name|bytes|date|url; with fewer than four fields this throws, and the
                 ' Catch in GETALL stops the pass, so later entries are not listed.
-                Dim a As String() = value.Split("|")
+                Dim fields As String() = value.Split("|")
                 ' Bytes to megabytes with two decimals, e.g. 5242880 gives "5.00 MB"; a
                 ' non-numeric size throws.
-                xxx = String.Format("{0:f2}", CDec(((CDbl(a(1))) / 1024) / 1024)) & " MB"
-                b = {xxx, a(2), a(3)}
-                ListViewMakeRow1(ListView1, 0, a(0), b)
+                sizeText = String.Format("{0:f2}", CDec(CDbl(fields(1)) / 1024 / 1024)) & " MB"
+                subitems = {sizeText, fields(2), fields(3)}
+                ListViewMakeRow(ListView1, 0, fields(0), subitems)
 
             Next
 
         End If
     End Function
 
-    Sub ListViewMakeRow1(ByVal lvw As System.Windows.Forms.ListView, ByVal image_index As Integer, ByVal item_title As String, ByVal ParamArray subitem_titles() As String)
+    Sub ListViewMakeRow(ByVal lvw As System.Windows.Forms.ListView, ByVal image_index As Integer, ByVal item_title As String, ByVal ParamArray subitem_titles() As String)
 
 
 
@@ -77,14 +77,14 @@ Public Class Main
         new_item.Font = rowFont
         ' An entry is marked as today when any subitem text contains today's date in the current
         ' culture's format.
-        Dim tkd As String = My.Computer.Clock.LocalTime.Date
+        Dim todayText As String = My.Computer.Clock.LocalTime.Date
 
         ' Add some subitems.
         Dim contains As Boolean = False
         Dim i As Integer
         For i = subitem_titles.GetLowerBound(0) To subitem_titles.GetUpperBound(0)
-            Dim sub_item As ListViewItem.ListViewSubItem = new_item.SubItems.Add(subitem_titles(i))
-            If subitem_titles(i).Contains(tkd) Then
+            new_item.SubItems.Add(subitem_titles(i))
+            If subitem_titles(i).Contains(todayText) Then
                 contains = True
                 new_item.ImageIndex = 0
             End If
