@@ -160,9 +160,9 @@ Public Class ZakuTextbox
 
     Private Sub ZakuTextbox_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
 
-        Dim ts As New SolidBrush(Me.ForeColor)
+        Dim textBrush As New SolidBrush(Me.ForeColor)
         e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
-        Dim Nrm As SizeF = e.Graphics.MeasureString(Me._CustomText, Me.Font)
+        Dim textSize As SizeF = e.Graphics.MeasureString(Me._CustomText, Me.Font)
 
         If _PProtect = True Then
             Dim Asterisk As String = ""
@@ -170,17 +170,17 @@ Public Class ZakuTextbox
             ' Len returns 0 for Nothing, so an unset text draws no asterisks. Asterisks sit at a
             ' fixed 6-pixel step from x=3, e.g. the fifth at x=27, not at their measured width.
             For i = 0 To Len(_CustomText) - 1
-                e.Graphics.DrawString("*", Me.Font, ts, 3 + (i * 6), 5)
+                e.Graphics.DrawString("*", Me.Font, textBrush, 3 + (i * 6), 5)
                 Asterisk &= "*"
 
             Next
-            Nrm = e.Graphics.MeasureString(Asterisk, Me.Font)
+            textSize = e.Graphics.MeasureString(Asterisk, Me.Font)
 
             If imselected = True Then
                 If Blink = True Then
                     ' The caret x is the measured asterisk width times 1.4, e.g. a width of 20
                     ' puts it at x=28.
-                    e.Graphics.DrawString("|", Me.Font, Brushes.Black, Nrm.Width * 1.4, 4)
+                    e.Graphics.DrawString("|", Me.Font, Brushes.Black, textSize.Width * 1.4, 4)
 
                 End If
             End If
@@ -190,15 +190,15 @@ Public Class ZakuTextbox
                 If Blink = True Then
                     ' The caret goes one pixel past the measured text width and is always black,
                     ' whatever ForeColor is.
-                    e.Graphics.DrawString("|", Me.Font, Brushes.Black, Nrm.Width + 1, 4)
+                    e.Graphics.DrawString("|", Me.Font, Brushes.Black, textSize.Width + 1, 4)
 
                 End If
             End If
 
-            e.Graphics.DrawString(Me._CustomText, Me.Font, ts, 2, 5)
+            e.Graphics.DrawString(Me._CustomText, Me.Font, textBrush, 2, 5)
 
         End If
-        ts.Dispose()
+        textBrush.Dispose()
     End Sub
     Private Sub textBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles textBox1.KeyPress
 
