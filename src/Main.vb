@@ -34,7 +34,7 @@ Public Class Main
 #End Region
 
 #Region "Regex_filtering"
-    Public Function filtering(source As String, id1 As String, id2 As String, Optional place As Integer = 0)
+    Public Sub filtering(source As String, id1 As String, id2 As String, Optional place As Integer = 0)
         Dim ms As MatchCollection
 
         ' "." also matches line breaks here, so an entry may span lines; the lazy group stops at
@@ -61,7 +61,7 @@ Public Class Main
             Next
 
         End If
-    End Function
+    End Sub
 
     Sub ListViewMakeRow(ByVal lvw As System.Windows.Forms.ListView, ByVal image_index As Integer, ByVal item_title As String, ByVal ParamArray subitem_titles() As String)
 
